@@ -1,0 +1,55 @@
+Partial Class FrmMain
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents mnuEntriesAllowMultipleInstances As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuEntriesUseExceptions As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator8 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuRunPrograms As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuRunDocuments As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuRunFolders As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuRunEmails As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuRunWebsites As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuRunWindows As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuRunCommands As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuRunControlApplets As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuRunCustomCommands As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuView As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuShowToolbar As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuShowStatusBar As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuShowColumnHeaders As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuShowLaunchConfirmation As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator7 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuSectionViewShortcuts As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuSectionViewExceptions As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem12 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuOptions As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuWindow As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuAlwaysOnTop As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem11 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuNewInstance As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuCenter As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuHelp As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuReportBug As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuLineReportBug As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuForum As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuHomepage As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem7 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuCheckForUpdates As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem9 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuAboutWindows As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuAbout As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents lstvShortcuts As System.Windows.Forms.ListView
+    Friend WithEvents chName As System.Windows.Forms.ColumnHeader
+    Friend WithEvents chShortcut As System.Windows.Forms.ColumnHeader
+    Friend WithEvents chType As System.Windows.Forms.ColumnHeader
+    Friend WithEvents chTarget As System.Windows.Forms.ColumnHeader
+    Friend WithEvents chArguments As System.Windows.Forms.ColumnHeader
+    Friend WithEvents chStatus As System.Windows.Forms.ColumnHeader
+    Friend WithEvents chWindowState As System.Windows.Forms.ColumnHeader
+    Friend WithEvents lstvExceptions As System.Windows.Forms.ListView
+    Friend WithEvents chExName As System.Windows.Forms.ColumnHeader
+    Friend WithEvents chExStatus As System.Windows.Forms.ColumnHeader
+    Friend WithEvents lstvReports As System.Windows.Forms.ListView
+    Friend WithEvents chDateTime As System.Windows.Forms.ColumnHeader
+End Class

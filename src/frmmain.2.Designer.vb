@@ -1,0 +1,51 @@
+Partial Class FrmMain
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents mnuRecentLists As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuLine5 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuExit As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuEdit As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuDelete As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuLine6 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuEnableSub As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuEnablePrograms As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuEnableDocuments As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuEnableFolders As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuEnableEmails As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuEnableWebsites As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuEnableWindows As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuEnableCommands As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuEnableControlApplets As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuEnableCustomCommands As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuDisableSub As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuDisablePrograms As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuDisableDocuments As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuDisableFolders As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuDisableEmails As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuDisableWebsites As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuDisableWindows As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuDisableCommands As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuDisableControlApplets As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuDisableCustomCommands As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuDeleteSub As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuDeletePrograms As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuDeleteDocuments As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuDeleteFolders As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuDeleteEmails As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuDeleteWebsites As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuDeleteWindows As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuDeleteCommands As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuDeleteControlApplets As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuDeleteCustomCommands As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuEngine As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuStart As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuStop As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem9 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuSettings As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuAskConfirmation As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuAC_TypeWindows As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuAC_TypeCommands As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuAC_TypeControlApplets As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuAC_TypeCustomCommands As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator12 As System.Windows.Forms.ToolStripSeparator
+End Class
