@@ -84,4 +84,270 @@ Partial Public Class FrmMain
     Friend WithEvents mnuCopy As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mnuPaste As System.Windows.Forms.ToolStripMenuItem
 
+    Private oKeysDown As New ArrayList
+    Private oProcesses As New ArrayList
+
+    ''' <summary>
+    ''' The entry types in the order of the menus by type. A menu item by type shows the plural.
+    ''' </summary>
+    Public Shared ReadOnly strTypes() As String = {"Program", "Document", "Folder", "Email", "Website", "Window", "Command", "Control Applet", "Custom Command", "String", "Key"}
+
+    Public Enum ENGINE_HowToStart
+        Normal
+        Minimized
+        SystemTray
+    End Enum
+
+#Region "Form Controls"
+
+    Public Sub ENGINE_Start(ByVal eHow As ENGINE_HowToStart, ByVal bReport As Boolean)
+        bENGINE_Running = True
+        tmrEngine.Enabled = True
+        Call wndShowEngineState()
+        If eHow = ENGINE_HowToStart.Minimized Then
+            WindowState = FormWindowState.Minimized
+        ElseIf eHow = ENGINE_HowToStart.SystemTray Then
+            Hide()
+            Call wndShowSystemTrayWarning()
+        End If
+        If bReport Then Report("Engine started")
+    End Sub
+    Public Sub ENGINE_Stop(ByVal bReport As Boolean)
+        bENGINE_Running = False
+        tmrEngine.Enabled = False
+        Call wndShowEngineState()
+        If bReport Then Report("Engine stopped")
+    End Sub
+    Private Sub wndShowEngineState()
+        bStartEngine.Enabled = Not bENGINE_Running
+        mnuStart.Enabled = Not bENGINE_Running
+        mnuStart2.Enabled = Not bENGINE_Running
+        bStopEngine.Enabled = bENGINE_Running
+        mnuStop.Enabled = bENGINE_Running
+        mnuStop2.Enabled = bENGINE_Running
+        ssStatus.Text = If(bENGINE_Running, "Engine running", "Engine stopped")
+    End Sub
+
+    ''' <summary>
+    ''' Launches an entry once for every press of its key while a Windows key is down.
+    ''' </summary>
+    Private Sub tmrEngine_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles tmrEngine.Tick
+        Dim bWindowsKey As Boolean = isKeyDown(vbKeyWinL) OrElse isKeyDown(vbKeyWinR)
+        For Each lvi As ListViewItem In ItemsOf(lstvShortcuts.Items)
+            If Not isKeyDown([Enum].Parse(GetType(Keys), lvi.SubItems(1).Text)) Then
+                oKeysDown.Remove(lvi)
+            ElseIf bWindowsKey AndAlso Not oKeysDown.Contains(lvi) Then
+                oKeysDown.Add(lvi)
+                Call ENTRY_Launch(lvi)
+            End If
+        Next
+    End Sub
+    Private Function isKeyDown(ByVal intKey As Integer) As Boolean
+        Return (GetAsyncKeyState(intKey) And &H8000) <> 0
+    End Function
+
+    ''' <summary>
+    ''' The one launch path of an entry (Name, Shortcut, Type, Target, Arguments, Status,
+    ''' WindowState, Launched): the engine and Run take it. Each launch, refusal or error is reported.
+    ''' </summary>
+    Public Sub ENTRY_Launch(ByVal lvi As ListViewItem)
+        Dim strType As String = lvi.SubItems(2).Text, strTarget As String = lvi.SubItems(3).Text
+        Dim strRefusal As String = ""
+        If lvi.SubItems(5).Text <> "Enabled" Then
+            strRefusal = "it is disabled"
+        ElseIf Not TypeItem(mnuSettings, strType).Checked Then
+            strRefusal = strType & " entries are not run"
+        ElseIf strType = "Program" AndAlso Not mnuEntriesAllowMultipleInstances.Checked AndAlso Process.GetProcessesByName(IO.Path.GetFileNameWithoutExtension(strTarget)).Length > 0 Then
+            strRefusal = "it is already running"
+        ElseIf mnuEntriesUseExceptions.Checked Then
+            For Each lviException As ListViewItem In lstvExceptions.Items
+                If lviException.SubItems(1).Text = "Enabled" AndAlso Process.GetProcessesByName(lviException.Text).Length > 0 Then strRefusal = "the exception " & lviException.Text & " is running"
+            Next
+        End If
+        Dim mnuAsk As ToolStripMenuItem = TypeItem(mnuAskConfirmation, strType)
+        If strRefusal = "" AndAlso mnuAsk IsNot Nothing AndAlso mnuAsk.Checked Then
+            Dim strKey As String = Split(mnuAsk.Tag, "/")(1)
+            With New FrmMessageBox
+                Call .Message("AskConfirmation", strKey, "Launch " & lvi.Text & "?", My.Application.Info.Title, "Ask before launching " & LCase(mnuAsk.Text), True, True, FrmMessageBox.ButtonTypes.YesNo)
+                If .ShowDialog() <> DialogResult.Yes Then strRefusal = "it was not confirmed"
+            End With
+            mnuAsk.Checked = CBool(oXML.Read("AskConfirmation", strKey, "0"))
+        End If
+        If strRefusal <> "" Then
+            Report(lvi.Text & " was not launched: " & strRefusal)
+            Exit Sub
+        End If
+
+        Try
+            Select Case strType
+                Case "Email"
+                    Process.Start("mailto:" & strTarget)
+                Case "Control Applet"
+                    Process.Start("control", strTarget)
+                Case "String"
+                    SendKeys.Send(System.Text.RegularExpressions.Regex.Replace(strTarget, "[+^%~(){}[\]]", "{$0}"))
+                Case "Key"
+                    SendKeys.Send(strTarget)
+                Case Else
+                    Process.Start(New ProcessStartInfo(strTarget, lvi.SubItems(4).Text) With {.WindowStyle = [Enum].Parse(GetType(ProcessWindowStyle), lvi.SubItems(6).Text)})
+            End Select
+            lvi.SubItems(7).Text = Val(lvi.SubItems(7).Text) + 1
+            Report("Launched " & lvi.Text & " (" & strType & ": " & strTarget & ")")
+            If mnuShowLaunchConfirmation.Checked Then niSystemTray.ShowBalloonTip(3000, My.Application.Info.Title, "Launched " & lvi.Text, ToolTipIcon.Info)
+        Catch ex As Exception
+            Report(lvi.Text & " could not be launched: " & ex.Message)
+        End Try
+    End Sub
+    Private Sub ENTRY_Launch(ByVal strName As String, ByVal strType As String, ByVal strTarget As String)
+        Call ENTRY_Launch(New ListViewItem({strName, "", strType, strTarget, "", "Enabled", "Normal", "0"}))
+    End Sub
+    ''' <summary>
+    ''' The item of a menu by type that stands for the type, or Nothing.
+    ''' </summary>
+    Private Function TypeItem(ByVal mnuParent As ToolStripMenuItem, ByVal strType As String) As ToolStripMenuItem
+        For Each mnuItem As ToolStripItem In mnuParent.DropDownItems
+            If mnuItem.Text = strType & "s" Then Return mnuItem
+        Next
+        Return Nothing
+    End Function
+    Public Sub Report(ByVal strDescription As String)
+        lstvReports.Items.Add(New ListViewItem({Now.ToString, strDescription}))
+    End Sub
+    Private Function ItemsOf(ByVal oItems As ICollection) As ListViewItem()
+        Dim lviItems(oItems.Count - 1) As ListViewItem
+        oItems.CopyTo(lviItems, 0)
+        Return lviItems
+    End Function
+    ''' <summary>
+    ''' The list that is shown: shortcuts or exceptions.
+    ''' </summary>
+    Private Function lstvShown() As ListView
+        Return If(mnuSectionViewShortcuts.Checked, lstvShortcuts, lstvExceptions)
+    End Function
+
+    Private Sub mnuStart_Click(ByVal sender As Object, ByVal e As EventArgs) Handles bStartEngine.ButtonClick, mnuStart.Click, mnuStart2.Click
+        If mnuStartMinimized.Checked Then
+            Call ENGINE_Start(ENGINE_HowToStart.Minimized, True)
+        ElseIf mnuStartSystemTray.Checked Then
+            Call ENGINE_Start(ENGINE_HowToStart.SystemTray, True)
+        Else
+            Call ENGINE_Start(ENGINE_HowToStart.Normal, True)
+        End If
+    End Sub
+    Private Sub mnuStop_Click(ByVal sender As Object, ByVal e As EventArgs) Handles bStopEngine.Click, mnuStop.Click, mnuStop2.Click
+        Call ENGINE_Stop(True)
+    End Sub
+    Private Sub mnuStartNormally_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuStartNormally.Click, mnuStartMinimized.Click, mnuStartSystemTray.Click
+        mnuStartNormally.Checked = sender Is mnuStartNormally
+        mnuStartMinimized.Checked = sender Is mnuStartMinimized
+        mnuStartSystemTray.Checked = sender Is mnuStartSystemTray
+        oXML.Write("Engine", "StartNormally", If(mnuStartNormally.Checked, "1", "0"))
+        oXML.Write("Engine", "StartMinimized", If(mnuStartMinimized.Checked, "1", "0"))
+        oXML.Write("Engine", "StartSystemTray", If(mnuStartSystemTray.Checked, "1", "0"))
+    End Sub
+    Private Sub mnuRun_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuRun.Click
+        For Each lvi As ListViewItem In ItemsOf(lstvShortcuts.SelectedItems)
+            Call ENTRY_Launch(lvi)
+        Next
+    End Sub
+
+    Public Sub wndInstallImages()
+        ilImages.Images.AddRange({SystemIcons.Application.ToBitmap, SystemIcons.Shield.ToBitmap, SystemIcons.Information.ToBitmap})
+        lstvShortcuts.SmallImageList = ilImages
+        lstvExceptions.SmallImageList = ilImages
+        lstvReports.SmallImageList = ilImages
+    End Sub
+    ''' <summary>
+    ''' Column widths are kept in section Columns under each column's name.
+    ''' </summary>
+    Public Sub wndGetColumnSizes()
+        For Each lstv As ListView In {lstvShortcuts, lstvExceptions, lstvReports}
+            For Each ch As ColumnHeader In lstv.Columns
+                ch.Width = CInt(oXML.Read("Columns", ch.Name, ch.Width))
+            Next
+        Next
+    End Sub
+    Private Sub FrmMain_FormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs) Handles Me.FormClosing
+        For Each lstv As ListView In {lstvShortcuts, lstvExceptions, lstvReports}
+            For Each ch As ColumnHeader In lstv.Columns
+                oXML.Write("Columns", ch.Name, ch.Width)
+            Next
+        Next
+        With New clsXML_ListView
+            .Filename = My.Application.Info.DirectoryPath & "\exceptions.wle"
+            .List = lstvExceptions
+            Call .Write()
+            If CBool(oXML.Read("Settings", "RememberReports", "0")) Then
+                .Filename = My.Application.Info.DirectoryPath & "\reports.wlr"
+                .List = lstvReports
+                Call .Write()
+            End If
+        End With
+    End Sub
+    ''' <summary>
+    ''' Places the search field in the room that Settings leaves at the bottom of the shortcuts panel.
+    ''' </summary>
+    Public Sub wndResize()
+        cbSearch.SetBounds(2, scMain.Panel1.Height - cbSearch.Height - 2, scMain.Panel1.Width - 4, cbSearch.Height)
+    End Sub
+    Public Sub wndSortShortcuts()
+        lstvShortcuts.Sort()
+    End Sub
+    Public Sub wndSortExceptions()
+        lstvExceptions.Sort()
+    End Sub
+    Public Sub wndUpdateTitle()
+        Text = My.Application.Info.Title & If(strOpenedFilename <> "", " - " & IO.Path.GetFileName(strOpenedFilename), "")
+    End Sub
+    Public Sub wndShowSystemTrayWarning()
+        niSystemTray.ShowBalloonTip(5000, My.Application.Info.Title, My.Application.Info.Title & " keeps running in the system tray.", ToolTipIcon.Info)
+    End Sub
+    Public Sub cbSearch_LostFocus(ByVal sender As Object, ByVal e As EventArgs) Handles cbSearch.LostFocus
+        Dim strText As String = cbSearch.Text
+        If strText <> "" Then
+            cbSearch.Items.Remove(strText)
+            cbSearch.Items.Insert(0, strText)
+            cbSearch.Text = strText
+        End If
+        Call Combo_Save(My.Application.Info.DirectoryPath & "\search.lst", cbSearch)
+    End Sub
+    Public Sub tmrTimer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles tmrTimer.Tick
+        Call wndShowEngineState()
+        ssShortcuts.Text = "Shortcuts: " & lstvShortcuts.Items.Count
+        ssExceptions.Text = "Exceptions: " & lstvExceptions.Items.Count
+        ssReports.Text = "Reports: " & lstvReports.Items.Count
+        llNoShortcuts.Visible = lstvShortcuts.Items.Count = 0
+        llNoExceptions.Visible = lstvExceptions.Items.Count = 0
+        llNoReports.Visible = lstvReports.Items.Count = 0
+    End Sub
+
+    ''' <summary>
+    ''' Reads a list file into the shortcuts: bClear opens it as the list's file, else its entries are added.
+    ''' </summary>
+    Public Sub List_Open(ByVal strFilename As String, ByVal bClear As Boolean)
+        With New clsXML_ListView
+            .Filename = strFilename
+            .List = lstvShortcuts
+            Call .Read(-1, bClear)
+        End With
+        If bClear Then Call List_Remember(strFilename)
+        Call wndSortShortcuts()
+    End Sub
+    Public Sub List_Save(ByVal strFilename As String)
+        With New clsXML_ListView
+            .Filename = strFilename
+            .List = lstvShortcuts
+            Call .Write()
+        End With
+        Call List_Remember(strFilename)
+    End Sub
+    Private Sub List_Remember(ByVal strFilename As String)
+        strOpenedFilename = strFilename
+        oXML.Write("Settings", "LastUsed", strFilename)
+        Call RecentLists_Save(strFilename)
+        Call wndUpdateTitle()
+    End Sub
+
+#End Region
+
 End Class

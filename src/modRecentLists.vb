@@ -128,4 +128,23 @@ Partial Module modRecentLists
 
         Return strTmp
     End Function
+    ''' <summary>
+    ''' Rebuilds File > Recent lists from List1 to ListN: each item shows its slot number and file
+    ''' name, and opens that list when clicked.
+    ''' </summary>
+    Public Sub RecentLists_Open()
+        Call RecentLists_RemoveMenus()
+
+        Dim i As Integer, strFilename As String
+        For i = 1 To intMAXLISTS
+            strFilename = oXML.Read("RecentLists", "List" & i, "")
+            If strFilename <> "" Then
+                wndMain.mnuRecentLists.DropDownItems.Add(Format(i, Number(intMAXLISTS)) & " " & strFilename, Nothing, AddressOf RecentLists_Click).Tag = strFilename
+            End If
+        Next
+        wndMain.mnuRecentLists.Enabled = Not RecentLists_isClear()
+    End Sub
+    Private Sub RecentLists_Click(ByVal sender As Object, ByVal e As EventArgs)
+        Call wndMain.List_Open(CStr(CType(sender, ToolStripItem).Tag), True)
+    End Sub
 End Module

@@ -1,0 +1,24 @@
+Option Explicit On
+
+Imports System.IO
+
+Module modFunctions
+    Public Sub Directory_Create(ByVal strPath As String)
+        If Not Directory.Exists(strPath) Then Directory.CreateDirectory(strPath)
+    End Sub
+    Public Function File_Exists(ByVal strFilename As String) As Boolean
+        Return File.Exists(strFilename)
+    End Function
+    ''' <summary>
+    ''' Replaces the combo box's items with the file's lines.
+    ''' </summary>
+    Public Sub Combo_Open(ByVal strFilename As String, ByVal cbCombo As ComboBox)
+        cbCombo.Items.Clear()
+        cbCombo.Items.AddRange(File.ReadAllLines(strFilename))
+    End Sub
+    Public Sub Combo_Save(ByVal strFilename As String, ByVal cbCombo As ComboBox)
+        Dim strLines(cbCombo.Items.Count - 1) As String
+        cbCombo.Items.CopyTo(strLines, 0)
+        File.WriteAllLines(strFilename, strLines)
+    End Sub
+End Module
