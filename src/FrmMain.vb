@@ -288,7 +288,8 @@ Partial Public Class FrmMain
     ''' Places the search field in the room that Settings leaves at the bottom of the shortcuts panel.
     ''' </summary>
     Public Sub wndResize()
-        cbSearch.SetBounds(2, scMain.Panel1.Height - cbSearch.Height - 2, scMain.Panel1.Width - 4, cbSearch.Height)
+        ' SplitterPanel's own Height reads 0 under Mono while the window is hidden, so ClientSize is used.
+        cbSearch.SetBounds(2, scMain.Panel1.ClientSize.Height - cbSearch.Height - 2, scMain.Panel1.ClientSize.Width - 4, cbSearch.Height)
     End Sub
     Public Sub wndSortShortcuts()
         lstvShortcuts.Sort()
