@@ -297,14 +297,17 @@ Partial Class FrmMain
         mmMainMenu = New MenuStrip
         mmMainMenu.Items.AddRange({mnuFile, mnuEdit, mnuView, mnuEngine, mnuWindow, mnuHelp})
 
+        ' Mono's button constructors drop the items that they are given, so they are added afterwards.
         mnuAddShortcut3 = New ToolStripMenuItem("Add shortcut...")
         mnuAddException3 = New ToolStripMenuItem("Add exception...")
-        bAdd = New ToolStripSplitButton("Add", Nothing, mnuAddShortcut3, mnuAddException3)
+        bAdd = New ToolStripSplitButton("Add")
+        bAdd.DropDownItems.AddRange({mnuAddShortcut3, mnuAddException3})
         ToolStripSeparator1 = New ToolStripSeparator
         mnuStartNormally = New ToolStripMenuItem("Start normally")
         mnuStartMinimized = New ToolStripMenuItem("Start minimized")
         mnuStartSystemTray = New ToolStripMenuItem("Start in system tray")
-        bStartEngine = New ToolStripSplitButton("Start engine", Nothing, mnuStartNormally, mnuStartMinimized, mnuStartSystemTray)
+        bStartEngine = New ToolStripSplitButton("Start engine")
+        bStartEngine.DropDownItems.AddRange({mnuStartNormally, mnuStartMinimized, mnuStartSystemTray})
         bStopEngine = New ToolStripButton("Stop engine")
         ToolStripSeparator2 = New ToolStripSeparator
         bViewShortcuts = New ToolStripButton("Shortcuts")
@@ -312,7 +315,8 @@ Partial Class FrmMain
         ToolStripSeparator9 = New ToolStripSeparator
         mnuStartLearning = New ToolStripMenuItem("Start learning")
         mnuStopLearning = New ToolStripMenuItem("Stop learning")
-        bExceptionLearning = New ToolStripDropDownButton("Exception learning", Nothing, mnuStartLearning, mnuStopLearning)
+        bExceptionLearning = New ToolStripDropDownButton("Exception learning")
+        bExceptionLearning.DropDownItems.AddRange({mnuStartLearning, mnuStopLearning})
         ToolStripSeparator5 = New ToolStripSeparator
         bViewReports = New ToolStripButton("Reports") With {.Tag = "Settings/ShowReportsPanel"}
         tsToolbar = New ToolStrip

@@ -349,6 +349,17 @@ Partial Public Class FrmMain
         Call wndUpdateTitle()
     End Sub
 
+    ''' <summary>
+    ''' Each toggle writes its own setting, kept as "Section/Key" in its Tag, and applies the settings again.
+    ''' </summary>
+    Private Sub mnuToggle_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuAlwaysOnTop.Click, mnuShowToolbar.Click, mnuShowStatusBar.Click, mnuShowColumnHeaders.Click, mnuShowReportsPanel.Click, bViewReports.Click, mnuShowSearchField.Click, mnuShowLaunchConfirmation.Click, mnuLock.Click, mnuEntriesAllowMultipleInstances.Click, mnuEntriesUseExceptions.Click, mnuAC_TypeWindows.Click, mnuAC_TypeCommands.Click, mnuAC_TypeControlApplets.Click, mnuAC_TypeCustomCommands.Click, mnuRunPrograms.Click, mnuRunDocuments.Click, mnuRunFolders.Click, mnuRunEmails.Click, mnuRunWebsites.Click, mnuRunWindows.Click, mnuRunCommands.Click, mnuRunControlApplets.Click, mnuRunCustomCommands.Click, mnuRunStrings.Click, mnuRunKeys.Click
+        sender.Checked = Not sender.Checked
+        Dim strSetting() As String = Split(sender.Tag, "/")
+        oXML.Write(strSetting(0), strSetting(1), If(sender.Checked, "1", "0"))
+        Call Settings()
+        bEnableSearching = mnuShowSearchField.Checked
+    End Sub
+
 #End Region
 
 End Class
