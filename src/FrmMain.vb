@@ -360,6 +360,124 @@ Partial Public Class FrmMain
         bEnableSearching = mnuShowSearchField.Checked
     End Sub
 
+    Private Sub mnuNew_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuNew.Click
+        lstvShortcuts.Items.Clear()
+        strOpenedFilename = ""
+        Call wndUpdateTitle()
+    End Sub
+    Private Sub mnuOpen_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuOpen.Click, mnuAddList.Click
+        With New OpenFileDialog With {.Filter = "Lists (*.wll)|*.wll|All files|*.*", .InitialDirectory = My.Application.Info.DirectoryPath & "\Lists"}
+            If .ShowDialog() = DialogResult.OK Then Call List_Open(.FileName, sender Is mnuOpen)
+        End With
+    End Sub
+    Private Sub mnuSave_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuSave.Click, mnuSaveAs.Click
+        If sender Is mnuSave AndAlso strOpenedFilename <> "" Then
+            Call List_Save(strOpenedFilename)
+            Exit Sub
+        End If
+        With New SaveFileDialog With {.Filter = "Lists (*.wll)|*.wll", .InitialDirectory = My.Application.Info.DirectoryPath & "\Lists"}
+            If .ShowDialog() = DialogResult.OK Then Call List_Save(.FileName)
+        End With
+    End Sub
+    Private Sub mnuExit_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuExit.Click, mnuExit2.Click
+        Close()
+    End Sub
+
+    Private Sub mnuAddShortcut_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuAddShortcut.Click, mnuAddShortcut2.Click, mnuAddShortcut3.Click
+        Dim lvi As New ListViewItem({"", "", "Program", "", "", "Enabled", "Normal", "0"})
+        If New FrmEntry().Edit(lvi) Then
+            lstvShortcuts.Items.Add(lvi)
+            Call wndSortShortcuts()
+        End If
+    End Sub
+    Private Sub mnuAddException_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuAddException.Click, mnuAddException2.Click, mnuAddException3.Click
+        Dim strName As String = InputBox("The process name of the program:", "Add exception")
+        If strName <> "" Then
+            lstvExceptions.Items.Add(New ListViewItem({strName, "Enabled"}))
+            Call wndSortExceptions()
+        End If
+    End Sub
+    Private Sub mnuProperties_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuProperties.Click
+        If lstvShown.SelectedItems.Count = 0 Then Exit Sub
+        Dim lvi As ListViewItem = lstvShown.SelectedItems(0)
+        If lstvShown() Is lstvShortcuts Then
+            If New FrmEntry().Edit(lvi) Then Call wndSortShortcuts()
+        Else
+            lvi.Text = InputBox("The process name of the program:", "Exception", lvi.Text)
+        End If
+    End Sub
+
+    Private Sub mnuCopy_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuCut.Click, mnuCopy.Click
+        oCopied = New ArrayList
+        For Each lvi As ListViewItem In ItemsOf(lstvShown.SelectedItems)
+            oCopied.Add(lvi.Clone())
+            If sender Is mnuCut Then lvi.Remove()
+        Next
+    End Sub
+    Private Sub mnuPaste_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuPaste.Click
+        For Each lvi As ListViewItem In oCopied
+            lstvShown.Items.Add(lvi.Clone())
+        Next
+    End Sub
+    Private Sub mnuDelete_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuDelete.Click, mnuDelete2.Click
+        For Each lvi As ListViewItem In ItemsOf(lstvShown.SelectedItems)
+            lvi.Remove()
+        Next
+    End Sub
+    Private Sub mnuSelectAll_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuSelectAll.Click
+        For Each lvi As ListViewItem In lstvShown.Items
+            lvi.Selected = True
+        Next
+    End Sub
+    Private Sub mnuStatusEnabled_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuStatusEnabled.Click, mnuStatusDisabled.Click
+        Dim intStatus As Integer = If(lstvShown() Is lstvShortcuts, chStatus, chExStatus).Index
+        For Each lvi As ListViewItem In lstvShown.SelectedItems
+            lvi.SubItems(intStatus).Text = sender.Text
+        Next
+    End Sub
+    ''' <summary>
+    ''' Enable, Disable and Delete by type act on every shortcut of the type that the item shows.
+    ''' </summary>
+    Private Sub mnuByType_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuEnablePrograms.Click, mnuEnableDocuments.Click, mnuEnableFolders.Click, mnuEnableEmails.Click, mnuEnableWebsites.Click, mnuEnableWindows.Click, mnuEnableCommands.Click, mnuEnableControlApplets.Click, mnuEnableCustomCommands.Click, mnuEnableStrings.Click, mnuEnableKeys.Click,
+            mnuDisablePrograms.Click, mnuDisableDocuments.Click, mnuDisableFolders.Click, mnuDisableEmails.Click, mnuDisableWebsites.Click, mnuDisableWindows.Click, mnuDisableCommands.Click, mnuDisableControlApplets.Click, mnuDisableCustomCommands.Click, mnuDisableStrings.Click, mnuDisableKeys.Click,
+            mnuDeletePrograms.Click, mnuDeleteDocuments.Click, mnuDeleteFolders.Click, mnuDeleteEmails.Click, mnuDeleteWebsites.Click, mnuDeleteWindows.Click, mnuDeleteCommands.Click, mnuDeleteControlApplets.Click, mnuDeleteCustomCommands.Click, mnuDeleteStrings.Click, mnuDeleteKeys.Click
+        For Each lvi As ListViewItem In ItemsOf(lstvShortcuts.Items)
+            If lvi.SubItems(2).Text & "s" = sender.Text Then
+                If sender.OwnerItem Is mnuDeleteSub Then
+                    lvi.Remove()
+                Else
+                    lvi.SubItems(5).Text = If(sender.OwnerItem Is mnuEnableSub, "Enabled", "Disabled")
+                End If
+            End If
+        Next
+    End Sub
+    ''' <summary>
+    ''' Delete dead entries drops programs, documents and folders whose target is gone; Delete duplicates
+    ''' drops later entries with the Type, Target and Arguments of an earlier one.
+    ''' </summary>
+    Private Sub mnuDeleteDead_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuDeleteDead.Click, mnuDeleteDuplicates.Click
+        Dim oSeen As New ArrayList
+        For Each lvi As ListViewItem In ItemsOf(lstvShortcuts.Items)
+            Dim strType As String = lvi.SubItems(2).Text, strTarget As String = lvi.SubItems(3).Text
+            Dim strEntry As String = strType & vbTab & strTarget & vbTab & lvi.SubItems(4).Text
+            If sender Is mnuDeleteDuplicates Then
+                If oSeen.Contains(strEntry) Then lvi.Remove() Else oSeen.Add(strEntry)
+            ElseIf (strType = "Program" OrElse strType = "Document" OrElse strType = "Folder") AndAlso Not IO.File.Exists(strTarget) AndAlso Not IO.Directory.Exists(strTarget) Then
+                lvi.Remove()
+            End If
+        Next
+    End Sub
+    ''' <summary>
+    ''' Keeps the engine items and Paste in step with the state, and disables what changes a list while Lock list is checked.
+    ''' </summary>
+    Private Sub tmrMenuText_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles tmrMenuText.Tick
+        Call wndShowEngineState()
+        For Each oItem As ToolStripItem In {mnuNew, mnuOpen, mnuAddList, mnuAddShortcut, mnuAddException, mnuAddShortcut2, mnuAddException2, bAdd, mnuCut, mnuDelete, mnuDelete2, mnuEnableSub, mnuDisableSub, mnuDeleteSub, mnuDeleteDead, mnuDeleteDuplicates, mnuStatusEnabled, mnuStatusDisabled, mnuProperties}
+            oItem.Enabled = Not mnuLock.Checked
+        Next
+        mnuPaste.Enabled = Not mnuLock.Checked AndAlso oCopied IsNot Nothing AndAlso oCopied.Count > 0
+    End Sub
+
 #End Region
 
 End Class
