@@ -438,8 +438,8 @@ Partial Public Class FrmMain
     ''' <summary>
     ''' Enable, Disable and Delete by type act on every shortcut of the type that the item shows.
     ''' </summary>
-    Private Sub mnuByType_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuEnablePrograms.Click, mnuEnableDocuments.Click, mnuEnableFolders.Click, mnuEnableEmails.Click, mnuEnableWebsites.Click, mnuEnableWindows.Click, mnuEnableCommands.Click, mnuEnableControlApplets.Click, mnuEnableCustomCommands.Click, mnuEnableStrings.Click, mnuEnableKeys.Click,
-            mnuDisablePrograms.Click, mnuDisableDocuments.Click, mnuDisableFolders.Click, mnuDisableEmails.Click, mnuDisableWebsites.Click, mnuDisableWindows.Click, mnuDisableCommands.Click, mnuDisableControlApplets.Click, mnuDisableCustomCommands.Click, mnuDisableStrings.Click, mnuDisableKeys.Click,
+    Private Sub mnuByType_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuEnablePrograms.Click, mnuEnableDocuments.Click, mnuEnableFolders.Click, mnuEnableEmails.Click, mnuEnableWebsites.Click, mnuEnableWindows.Click, mnuEnableCommands.Click, mnuEnableControlApplets.Click, mnuEnableCustomCommands.Click, mnuEnableStrings.Click, mnuEnableKeys.Click, _
+            mnuDisablePrograms.Click, mnuDisableDocuments.Click, mnuDisableFolders.Click, mnuDisableEmails.Click, mnuDisableWebsites.Click, mnuDisableWindows.Click, mnuDisableCommands.Click, mnuDisableControlApplets.Click, mnuDisableCustomCommands.Click, mnuDisableStrings.Click, mnuDisableKeys.Click, _
             mnuDeletePrograms.Click, mnuDeleteDocuments.Click, mnuDeleteFolders.Click, mnuDeleteEmails.Click, mnuDeleteWebsites.Click, mnuDeleteWindows.Click, mnuDeleteCommands.Click, mnuDeleteControlApplets.Click, mnuDeleteCustomCommands.Click, mnuDeleteStrings.Click, mnuDeleteKeys.Click
         For Each lvi As ListViewItem In ItemsOf(lstvShortcuts.Items)
             If lvi.SubItems(2).Text & "s" = sender.Text Then
@@ -477,6 +477,118 @@ Partial Public Class FrmMain
         Next
         mnuPaste.Enabled = Not mnuLock.Checked AndAlso oCopied IsNot Nothing AndAlso oCopied.Count > 0
     End Sub
+
+    Private Sub mnuSectionView_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuSectionViewShortcuts.Click, bViewShortcuts.Click, mnuSectionViewExceptions.Click, bViewExceptions.Click
+        oXML.Write("Settings", "ViewShortcuts", If(sender Is mnuSectionViewShortcuts OrElse sender Is bViewShortcuts, "1", "0"))
+        Call Settings()
+    End Sub
+    ''' <summary>
+    ''' While searching is on, selects the shortcuts whose name holds the text and shows the first.
+    ''' </summary>
+    Private Sub cbSearch_TextChanged(ByVal sender As Object, ByVal e As EventArgs) Handles cbSearch.TextChanged
+        If Not bEnableSearching Then Exit Sub
+        For Each lvi As ListViewItem In lstvShortcuts.Items
+            lvi.Selected = cbSearch.Text <> "" AndAlso InStr(lvi.Text, cbSearch.Text, CompareMethod.Text) > 0
+        Next
+        If lstvShortcuts.SelectedItems.Count > 0 Then lstvShortcuts.SelectedItems(0).EnsureVisible()
+    End Sub
+
+    ''' <summary>
+    ''' Learning notes the running processes; each tick adds the new ones that are not yet exceptions.
+    ''' </summary>
+    Private Sub mnuStartLearning_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuStartLearning.Click, mnuStopLearning.Click
+        oProcesses = ProcessNames()
+        tmrExceptions.Enabled = sender Is mnuStartLearning
+        mnuStartLearning.Enabled = Not tmrExceptions.Enabled
+        mnuStopLearning.Enabled = tmrExceptions.Enabled
+    End Sub
+    Public Sub tmrExceptions_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles tmrExceptions.Tick
+        For Each strName As String In ProcessNames()
+            If Not oProcesses.Contains(strName) Then
+                oProcesses.Add(strName)
+                If lstvExceptions.Items.Count = 0 OrElse lstvExceptions.FindItemWithText(strName, False, 0, False) Is Nothing Then
+                    lstvExceptions.Items.Add(New ListViewItem({strName, "Enabled"}))
+                    Report("Learned the exception " & strName)
+                End If
+            End If
+        Next
+    End Sub
+    Private Function ProcessNames() As ArrayList
+        ProcessNames = New ArrayList
+        For Each p As Process In Process.GetProcesses()
+            Try
+                ProcessNames.Add(p.ProcessName)
+            Catch ex As InvalidOperationException
+                ' The process ended while the list was read.
+            End Try
+        Next
+    End Function
+
+    Private Sub mnuNewReport_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuNewReport.Click
+        lstvReports.Items.Clear()
+    End Sub
+    Private Sub mnuDeleteReport_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuDeleteReport.Click
+        For Each lvi As ListViewItem In ItemsOf(lstvReports.SelectedItems)
+            lvi.Remove()
+        Next
+    End Sub
+
+    Private Sub mnuNewInstance_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuNewInstance.Click
+        Process.Start(Application.ExecutablePath, "/new_instance")
+    End Sub
+    Private Sub mnuCenter_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuCenter.Click
+        CenterToScreen()
+    End Sub
+    Private Sub mnuOpenWnd_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuOpenWnd.Click
+        Show()
+        WindowState = FormWindowState.Normal
+        Activate()
+    End Sub
+    Private Sub mnuOptions_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuOptions.Click, mnuOptions2.Click
+        Call New FrmOptions().ShowDialog()
+    End Sub
+    Private Sub mnuAbout_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuAbout.Click, mnuAbout2.Click
+        With My.Application.Info
+            MsgBox(.Title & vbNewLine & "Version " & .Version.Major & "." & .Version.Minor & ", build " & .Version.Build & vbNewLine & .Copyright, MsgBoxStyle.Information, "About " & .Title)
+        End With
+    End Sub
+    Private Sub mnuAboutWindows_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuAboutWindows.Click, mnuAboutWindows2.Click
+        MsgBox(Environment.OSVersion.VersionString, MsgBoxStyle.Information, "About Windows")
+    End Sub
+    ''' <summary>
+    ''' The link items open the address of their key in section Links as a Website entry does.
+    ''' </summary>
+    Private Sub mnuLink_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuReportBug.Click, mnuForum.Click, mnuHomepage.Click
+        Call ENTRY_Launch(sender.Text, "Website", oXML.Read("Links", sender.Tag, ""))
+    End Sub
+    Private Sub mnuInstallPrograms_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuInstallPrograms.Click
+        Call ENTRY_Launch("Install programs", "Control Applet", "appwiz.cpl")
+    End Sub
+    Private Sub mnuCheckForUpdates_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuCheckForUpdates.Click
+        Dim strFilename As String = My.Application.Info.DirectoryPath & "\Updates\version.xml"
+        Try
+            Call New Net.WebClient().DownloadFile(oXML.Read("Updates", "Address", ""), strFilename)
+            If UPDATE_isNewer(strFilename) Then
+                MsgBox("A newer version of " & My.Application.Info.Title & " is available.", MsgBoxStyle.Information)
+            Else
+                MsgBox("This is the latest version of " & My.Application.Info.Title & ".", MsgBoxStyle.Information)
+            End If
+        Catch ex As Exception
+            MsgBox("Could not check for updates: " & ex.Message, MsgBoxStyle.Exclamation)
+        End Try
+    End Sub
+    ''' <summary>
+    ''' Compares the Version and Build of a downloaded settings file ("1.2" and "#345", as Main
+    ''' writes them) with the running program's.
+    ''' </summary>
+    Public Function UPDATE_isNewer(ByVal strFilename As String) As Boolean
+        Dim oUpdate As New clsXML With {.Filename = strFilename}
+        Dim strTitle As String = My.Application.Info.Title
+        Dim vUpdate As New Version(oUpdate.Read(strTitle, "Version", "0.0") & "." & Mid(oUpdate.Read(strTitle, "Build", "#0"), 2))
+        With My.Application.Info.Version
+            Return vUpdate > New Version(.Major, .Minor, .Build)
+        End With
+    End Function
 
 #End Region
 

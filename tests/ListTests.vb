@@ -1,7 +1,6 @@
 Public Class ListTests
     Private Function Shortcuts(ByVal ParamArray strEntries() As String) As ListView.ListViewItemCollection
         StartTests.TempSettings()
-        wndMain.Show()
         Settings()
         modRecentLists.intMAXLISTS = 30
         wndMain.lstvShortcuts.Items.Clear()

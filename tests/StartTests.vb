@@ -4,6 +4,7 @@ Public Class StartTests
     Public Shared Function TempSettings() As String
         oXML.Filename = Path.GetTempFileName()
         File.Delete(oXML.Filename)
+        wndMain.Show()
         Return oXML.Filename
     End Function
 
@@ -14,7 +15,6 @@ Public Class StartTests
         File.WriteAllText(strList, "<List><Item><SubItem>Notes</SubItem><SubItem>N</SubItem></Item></List>")
         oXML.Write("Settings", "LastUsed", strList)
         oXML.Write("Settings", "ShowToolbar", "0")
-        wndMain.Show()
         Settings()
         Open()
         Assert.False(wndMain.tsToolbar.Visible)
