@@ -370,7 +370,7 @@ Partial Class FrmMain
         chStatus = New ColumnHeader With {.Name = "chStatus", .Text = "Status"}
         chWindowState = New ColumnHeader With {.Name = "chWindowState", .Text = "Window state", .Width = 80}
         chLaunched = New ColumnHeader With {.Name = "chLaunched", .Text = "Launched"}
-        lstvShortcuts = New ListView With {.Dock = DockStyle.Fill, .View = View.Details, .FullRowSelect = True, .Sorting = SortOrder.Ascending, .ContextMenuStrip = cmContext}
+        lstvShortcuts = New ListView With {.Dock = DockStyle.Fill, .View = View.Details, .FullRowSelect = True, .HideSelection = False, .Sorting = SortOrder.Ascending, .ContextMenuStrip = cmContext}
         lstvShortcuts.Columns.AddRange({chName, chShortcut, chType, chTarget, chArguments, chStatus, chWindowState, chLaunched})
         chExName = New ColumnHeader With {.Name = "chExName", .Text = "Name", .Width = 200}
         chExStatus = New ColumnHeader With {.Name = "chExStatus", .Text = "Status"}
