@@ -7,4 +7,4 @@ command -v mono >/dev/null && command -v xvfb-run >/dev/null && command -v xdoto
 dotnet build -c Release
 cp "$(dotnet nuget locals global-packages -l | cut -d' ' -f2)"xunit.runner.console/2.9.3/tools/net48/* bin/Release/net48/
 cd bin/Release/net48
-MONO_IOMAP=all xvfb-run -a mono xunit.console.exe Winlaunch.Tests.dll -parallel none -noshadow -appdomains required
+MONO_IOMAP=all MONO_WINFORMS_XIM_STYLE=disabled xvfb-run -a mono xunit.console.exe Winlaunch.Tests.dll -parallel none -noshadow -appdomains required
