@@ -8,7 +8,7 @@ Partial Public Class FrmMain
     ''' of the result means the key is down now. The low bit reports a press since an earlier query
     ''' and is shared with other callers, so it should not be relied on.
     ''' </summary>
-    Private Declare Function GetAsyncKeyState Lib "user32" (ByVal VKEY As Long) As Integer
+    Private Declare Function GetAsyncKeyState Lib "user32" (ByVal VKEY As Integer) As Integer
 
     Public strOpenedFilename As String
     ''' <summary>

@@ -19,7 +19,7 @@ static KeySym keysym_of(long vk)
     return NoSymbol;
 }
 
-int GetAsyncKeyState(long vk)
+int GetAsyncKeyState(int vk)
 {
     char keys[32];
     KeyCode code;
