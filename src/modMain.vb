@@ -329,8 +329,8 @@ Module modMain
     End Sub
     ''' <summary>
     ''' Loads the last used shortcut list, the exception list, saved reports and the search history.
-    ''' Any exception is swallowed, so whatever loaded before the failure stays and the rest is
-    ''' skipped.
+    ''' A list that can't be read is named in a message and the rest still loads; any other
+    ''' exception is swallowed, so whatever loaded before the failure stays and the rest is skipped.
     ''' </summary>
     Public Sub Open()
         Dim strFilename, strExceptionsFilename, strReportsFilename As String
@@ -344,17 +344,21 @@ Module modMain
         Try
             ' List of shortcuts...
             If ((strFilename <> "") AndAlso (File.Exists(strFilename) = True)) Then
-                Dim wXML As New clsXML_ListView
-                wXML.Filename = strFilename
-                wXML.List = wndMain.lstvShortcuts
-                Call wXML.Read(-1, True)
-                wXML = Nothing
+                Try
+                    Dim wXML As New clsXML_ListView
+                    wXML.Filename = strFilename
+                    wXML.List = wndMain.lstvShortcuts
+                    Call wXML.Read(-1, True)
+                    wXML = Nothing
 
-                ' Set only after the read succeeds. If Read throws, the catch also skips the
-                ' exceptions and reports lists.
-                wndMain.strOpenedFilename = strFilename
-                Call wndMain.wndSortShortcuts()
-                Call wndMain.wndUpdateTitle()
+                    ' Set only after the read succeeds. If Read throws, the user is told and the
+                    ' exceptions and reports lists still load.
+                    wndMain.strOpenedFilename = strFilename
+                    Call wndMain.wndSortShortcuts()
+                    Call wndMain.wndUpdateTitle()
+                Catch exList As Exception
+                    MsgBox("Could not open " & strFilename & ": " & exList.Message, MsgBoxStyle.Exclamation)
+                End Try
             End If
 
             ' List of shortcut exceptions...
