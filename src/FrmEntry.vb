@@ -10,12 +10,6 @@ Public Class FrmEntry
     Private ReadOnly intColumns() As Integer = {0, 1, 2, 3, 4, 6}
 
     Public Sub New()
-        Text = "Entry"
-        FormBorderStyle = FormBorderStyle.FixedDialog
-        MaximizeBox = False
-        MinimizeBox = False
-        StartPosition = FormStartPosition.CenterParent
-        ClientSize = New Size(380, 230)
         Dim tlpFields As New TableLayoutPanel With {.Dock = DockStyle.Fill, .ColumnCount = 2, .Padding = New Padding(8)}
         Dim strLabels() As String = {"Name", "Shortcut", "Type", "Target", "Arguments", "Window state"}
         For i As Integer = 0 To 5
@@ -31,12 +25,7 @@ Public Class FrmEntry
         For Each i As Integer In {1, 2, 5}
             CType(cFields(i), ComboBox).DropDownStyle = ComboBoxStyle.DropDownList
         Next
-
-        Dim flpButtons As New FlowLayoutPanel With {.Dock = DockStyle.Bottom, .FlowDirection = FlowDirection.RightToLeft, .Height = 36}
-        CancelButton = New Button With {.Text = "Cancel", .DialogResult = DialogResult.Cancel}
-        AcceptButton = New Button With {.Text = "OK", .DialogResult = DialogResult.OK}
-        flpButtons.Controls.AddRange({CancelButton, AcceptButton})
-        Controls.AddRange({tlpFields, flpButtons})
+        Call Dialog_Setup(Me, "Entry", New Size(380, 230), tlpFields)
     End Sub
 
     ''' <summary>

@@ -20,12 +20,6 @@ Public Class FrmOptions
     Private nudRecentLists As New NumericUpDown With {.Maximum = 99}
 
     Public Sub New()
-        Text = "Options"
-        FormBorderStyle = FormBorderStyle.FixedDialog
-        MaximizeBox = False
-        MinimizeBox = False
-        StartPosition = FormStartPosition.CenterParent
-        ClientSize = New Size(300, 330)
         Dim flpOptions As New FlowLayoutPanel With {.Dock = DockStyle.Fill, .FlowDirection = FlowDirection.TopDown, .Padding = New Padding(8)}
         For i As Integer = 0 To 8
             Dim strSetting() As String = Split(strOptions(i, 0), "/")
@@ -35,12 +29,7 @@ Public Class FrmOptions
         chkOptions(2).Checked = reg_Exists(My.Application.Info.Title)
         nudRecentLists.Value = CInt(oXML.Read("Settings", "RecentListsAllowed", "30"))
         flpOptions.Controls.AddRange({New Label With {.Text = "Recent lists", .AutoSize = True}, nudRecentLists})
-
-        Dim flpButtons As New FlowLayoutPanel With {.Dock = DockStyle.Bottom, .FlowDirection = FlowDirection.RightToLeft, .Height = 36}
-        CancelButton = New Button With {.Text = "Cancel", .DialogResult = DialogResult.Cancel}
-        AcceptButton = New Button With {.Text = "OK", .DialogResult = DialogResult.OK}
-        flpButtons.Controls.AddRange({CancelButton, AcceptButton})
-        Controls.AddRange({flpOptions, flpButtons})
+        Call Dialog_Setup(Me, "Options", New Size(300, 330), flpOptions)
     End Sub
 
     Private Sub FrmOptions_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs) Handles Me.FormClosed

@@ -21,4 +21,22 @@ Module modFunctions
         cbCombo.Items.CopyTo(strLines, 0)
         File.WriteAllLines(strFilename, strLines)
     End Sub
+    ''' <summary>
+    ''' Makes the form a fixed dialog, centred on its owner, with cContent above OK and Cancel.
+    ''' </summary>
+    Public Sub Dialog_Setup(ByVal frmDialog As Form, ByVal strText As String, ByVal szClient As Size, ByVal cContent As Control)
+        With frmDialog
+            .Text = strText
+            .FormBorderStyle = FormBorderStyle.FixedDialog
+            .MaximizeBox = False
+            .MinimizeBox = False
+            .StartPosition = FormStartPosition.CenterParent
+            .ClientSize = szClient
+            Dim flpButtons As New FlowLayoutPanel With {.Dock = DockStyle.Bottom, .FlowDirection = FlowDirection.RightToLeft, .Height = 36}
+            .CancelButton = New Button With {.Text = "Cancel", .DialogResult = DialogResult.Cancel}
+            .AcceptButton = New Button With {.Text = "OK", .DialogResult = DialogResult.OK}
+            flpButtons.Controls.AddRange({.CancelButton, .AcceptButton})
+            .Controls.AddRange({cContent, flpButtons})
+        End With
+    End Sub
 End Module
