@@ -59,7 +59,7 @@ Module modMain
             If (UBound(Process.GetProcessesByName(Process.GetCurrentProcess.ProcessName)) > 0) Then
                 Dim strMessage As String = "It has been detected that there is another version of this application already running." & vbNewLine & vbNewLine
                 strMessage &= "This application will now be closed."
-                ' End stops the process at once, so Application.Run and Destory are never reached.
+                ' End stops the process at once, so Application.Run and Destroy are never reached.
                 With New FrmMessageBox
                     Call .Message("Settings", "AllowMultipleInstances", strMessage, Assembly.GetExecutingAssembly.GetName.Name & " Already Running", "Allow multiple instances of Winlaunch to be used...", True, False, FrmMessageBox.ButtonTypes.OK)
                     Call .ShowDialog()
@@ -172,13 +172,13 @@ Module modMain
         End If
 
         ' Destroy
-        Call Destory()
+        Call Destroy()
     End Sub
     ''' <summary>
     ''' Runs after the message loop ends. Disposing the NotifyIcon removes it from the notification
     ''' area so no stale icon remains.
     ''' </summary>
-    Private Sub Destory()
+    Private Sub Destroy()
         If CBool(oXML.Read("Settings", "UseSystemTraySupport", "1")) Then
             wndMain.niSystemTray.Dispose()
         End If
