@@ -45,15 +45,15 @@ Module modMain
     End Sub
     Private Sub Main(ByVal strArguments() As String)
         ' Check / set commandline arguments...
-        Dim bAllowMulti As Boolean = True
+        Dim bCheckInstances As Boolean = True
         ' When the first argument contains "/new_instance", the duplicate-instance check below is
         ' skipped.
         If ((strArguments.Length > 1) AndAlso (InStr(strArguments(1), "/new_instance") > 0)) Then
-            bAllowMulti = False
+            bCheckInstances = False
         End If
 
         ' Check other instances running
-        If ((bAllowMulti) AndAlso CBool(oXML.Read("Settings", "AllowMultipleInstances", "0")) = False) Then
+        If ((bCheckInstances) AndAlso CBool(oXML.Read("Settings", "AllowMultipleInstances", "0")) = False) Then
             ' GetProcessesByName includes this process, so UBound > 0 means at least two processes
             ' share the name. Any process with the same name counts, wherever its file lives.
             If (UBound(Process.GetProcessesByName(Process.GetCurrentProcess.ProcessName)) > 0) Then
