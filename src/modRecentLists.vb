@@ -1,7 +1,7 @@
 Option Strict On
 Option Explicit On 
 
-Partial Module modRecentLists
+Module modRecentLists
     ''' <summary>
     ''' Number of recent list slots, List1 to ListN. It is set from RecentListsAllowed at startup;
     ''' with zero, every loop here does nothing.
@@ -34,8 +34,6 @@ Partial Module modRecentLists
         Dim i As Integer, strValue As String
         For i = 1 To intMAXLISTS
             strValue = oXML.Read("RecentLists", "List" & i, "")
-            If strValue <> "" Then strValue = strValue
-
             If strValue <> "" Then bIsClear = False
         Next
 
@@ -89,8 +87,6 @@ Partial Module modRecentLists
         For X = 1 To intMAXLISTS
             ' The shortcuts are moved all down...
             strTmp(X) = oXML.Read("RecentLists", "List" & X, "")
-            If strTmp(X) <> "" Then strTmp(X) = strTmp(X)
-
             ' Does file already exist in list? if so, then don't re-do it again...
             If LCase(strTmp(X)) = LCase(strFilename) Then Exit Sub
         Next
