@@ -70,10 +70,7 @@ Public Class clsINI
 	End Function
 	
 	Public Sub Write(ByVal strSection As String, ByVal strSetting As String, ByVal strValue As String)
-		Dim lngReturn As Integer
-		
-		lngReturn = WritePrivateProfileString(strSection, strSetting, strValue, strINI_Filename)
-		
+		Call WritePrivateProfileString(strSection, strSetting, strValue, strINI_Filename)
 	End Sub
 	
 	Private Function Clean(ByVal strString As String) As String

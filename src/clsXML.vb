@@ -60,8 +60,7 @@ Public Class clsXML
             Dim node As XmlNode = xmldoc.DocumentElement.SelectSingleNode("/Configuration/" & strSection & "/Setting[@Name=""" + strSetting + """]")
             If node Is Nothing = False Then
                 ' A matching node without a Value attribute throws and falls back to strDefault.
-                Dim value As String = node.Attributes.GetNamedItem("Value").Value
-                Return value
+                Return node.Attributes.GetNamedItem("Value").Value
             Else
                 Return strDefault
             End If

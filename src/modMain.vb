@@ -299,14 +299,12 @@ Module modMain
 
                 ' Leaves room at the bottom of Panel1 for the search box plus 4 pixels, e.g. a
                 ' height of 21 gives a bottom padding of 25.
-                Dim sp As New Padding(0, 0, 0, .cbSearch.Height + 4)
-                .scMain.Panel1.Padding = sp
+                .scMain.Panel1.Padding = New Padding(0, 0, 0, .cbSearch.Height + 4)
             Else
                 .mnuShowSearchField.Checked = False
                 .cbSearch.Visible = False
 
-                Dim sp As New Padding(0, 0, 0, 0)
-                .scMain.Panel1.Padding = sp
+                .scMain.Panel1.Padding = Padding.Empty
             End If
 
             If CBool(oXML.Read("Settings", "ShowToolTips", "1")) Then
